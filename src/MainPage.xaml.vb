@@ -11,10 +11,10 @@ Public NotInheritable Class MainPage
         ' is empty.
         Dim query = From c In x.Descendants("画像名")
 
-        Dim Imagelist As New List(Of ImageInfo)
+        Dim ImageList As New List(Of ImageInfo)
 
         For Each c In query
-            Imagelist.Add(New ImageInfo() With _
+            ImageList.Add(New ImageInfo() With _
                     {.画像名 = "ms-appx:///Images/" & c.Value, .ファイル名 = c.Value})
         Next
         GridView1.ItemsSource = ImageList
